@@ -1,0 +1,1 @@
+<%@ Application Language="C#" CodeBehind="Global.asax.vb" Inherits="TeachersWorkSheets.Global_asax" %>

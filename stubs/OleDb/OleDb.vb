@@ -1,0 +1,113 @@
+' Stand-in for the OLE DB provider and the Access database, which Mono does not have. Only the
+' members that the site calls; each call is handed on to SQLite through the ADO.NET provider
+' "Mono.Data.Sqlite", with the same connection string as Web.config. As OLE DB does, parameters
+' bind by position: each @name in the SQL becomes "?" and takes the values in the order added.
+' Jet's "SELECT TOP n ..." becomes "SELECT ... LIMIT n".
+Imports System.Collections.Generic
+Imports System.Data.Common
+Imports System.Text.RegularExpressions
+
+Namespace System.Data.OleDb
+
+    Public Class OleDbConnection
+        Implements IDisposable
+
+        Friend ReadOnly Inner As DbConnection
+
+        Public Sub New(connectionString As String)
+            Inner = DbProviderFactories.GetFactory("Mono.Data.Sqlite").CreateConnection()
+            Inner.ConnectionString = connectionString
+        End Sub
+
+        Public Sub Open()
+            Inner.Open()
+        End Sub
+
+        Public Sub Close()
+            Inner.Close()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Inner.Dispose()
+        End Sub
+    End Class
+
+    Public Class OleDbParameterCollection
+        Friend ReadOnly Values As New List(Of Object)
+
+        Public Sub AddWithValue(parameterName As String, value As Object)
+            Values.Add(value)
+        End Sub
+    End Class
+
+    Public Class OleDbCommand
+        Implements IDisposable
+
+        Private ReadOnly commandText As String
+        Private ReadOnly connection As OleDbConnection
+        Public ReadOnly Property Parameters As New OleDbParameterCollection
+
+        Public Sub New(cmdText As String, conn As OleDbConnection)
+            commandText = cmdText
+            connection = conn
+        End Sub
+
+        Public Function ExecuteNonQuery() As Integer
+            Using command As DbCommand = CreateCommand()
+                Return command.ExecuteNonQuery()
+            End Using
+        End Function
+
+        Public Function ExecuteReader() As OleDbDataReader
+            Return New OleDbDataReader(CreateCommand().ExecuteReader())
+        End Function
+
+        Private Function CreateCommand() As DbCommand
+            Dim sql As String = Regex.Replace(commandText, "@\w+", "?")
+            sql = Regex.Replace(sql, "^\s*SELECT\s+TOP\s+(\d+)\s+(.*)$", "SELECT $2 LIMIT $1",
+                                RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim command As DbCommand = connection.Inner.CreateCommand()
+            command.CommandText = sql
+            For Each value As Object In Parameters.Values
+                Dim parameter As DbParameter = command.CreateParameter()
+                parameter.Value = If(value, DBNull.Value)
+                command.Parameters.Add(parameter)
+            Next
+            Return command
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+    End Class
+
+    Public Class OleDbDataReader
+        Private ReadOnly reader As DbDataReader
+
+        Friend Sub New(inner As DbDataReader)
+            reader = inner
+        End Sub
+
+        Public Function Read() As Boolean
+            Return reader.Read()
+        End Function
+
+        Public ReadOnly Property HasRows As Boolean
+            Get
+                Return reader.HasRows
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ordinal As Integer) As Object
+            Get
+                Return reader(ordinal)
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(name As String) As Object
+            Get
+                Return reader(name)
+            End Get
+        End Property
+    End Class
+
+End Namespace
