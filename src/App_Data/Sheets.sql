@@ -1,5 +1,4 @@
 -- The site's database (SQLite). The start script creates App_Data/Sheets.db from this file.
-PRAGMA journal_mode = WAL;
 CREATE TABLE ActivitySheet (ID INTEGER PRIMARY KEY AUTOINCREMENT, ShtFile TEXT, ShtName TEXT,
     ShtDescription TEXT, ShtSubject TEXT, ShtGrade TEXT, ShtCreator TEXT, ShtRegDate DATETIME,
     Likes INTEGER NOT NULL DEFAULT 0);
