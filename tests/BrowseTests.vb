@@ -17,7 +17,7 @@ Public Class BrowseTests
         Assert.Contains("<td>Listed sheet</td>", page)
         Assert.Contains($"href=""Details.aspx?ID={id}""", page)
         Assert.Contains($"href=""ShowIt.aspx?ID={id}""", page)
-        Assert.Contains("SheetUploading.aspx", page)
+        Assert.Matches("ImageButton1""[^>]*SheetUploading\.aspx", page)
     End Sub
 
     <Fact>

@@ -41,6 +41,14 @@ Public Class SiteFixture
         Return Run("sqlite3", Path.Combine(Folder, "App_Data", "Sheets.db"), query).Trim()
     End Function
 
+    ''' <summary>Uploads a sheet through SheetUploading.aspx as the signed-in user and returns its ID.</summary>
+    Public Function AddSheet(browser As Browser, name As String, Optional subject As String = "Maths") As String
+        browser.Open("SheetUploading.aspx")
+        browser.Post(New Dictionary(Of String, String) From {{"tb_SName", name}, {"dd_ShtSubjects", subject}, {"dd_Shtgrade", "4"}, {"Button1", "Upload"}},
+                     Tuple.Create("fup_SFile", name & ".txt", Text.Encoding.UTF8.GetBytes("sheet " & name)))
+        Return Sql($"SELECT ID FROM ActivitySheet WHERE ShtName = '{name}'")
+    End Function
+
     Private Shared Function Run(program As String, ParamArray args As String()) As String
         Dim info As New ProcessStartInfo(program, args) With {.RedirectStandardOutput = True}
         Using p As Process = Process.Start(info)
@@ -81,12 +89,20 @@ Public Class Browser
 
     ''' <summary>Posts the current page's form; returns the page it leads to, or an outside redirect's address.</summary>
     Public Function Post(fields As Dictionary(Of String, String), Optional file As Tuple(Of String, String, Byte()) = Nothing) As String
-        Dim form As New MultipartFormDataContent()
-        For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)""[^>]*value=""([^""]*)""")
-            If Not fields.ContainsKey(m.Groups(1).Value) Then form.Add(New StringContent(WebUtility.HtmlDecode(m.Groups(2).Value)), m.Groups(1).Value)
+        Dim values As New Dictionary(Of String, String)
+        For Each input As Match In Regex.Matches(Html, "<input type=""(?:hidden|text)""([^>]*)>")
+            Dim value As Match = Regex.Match(input.Value, " value=""([^""]*)""")
+            values(Regex.Match(input.Value, " name=""([^""]+)""").Groups(1).Value) = WebUtility.HtmlDecode(value.Groups(1).Value)
+        Next
+        For Each list As Match In Regex.Matches(Html, "<select name=""([^""]+)""[^>]*>.*?selected=""selected"" value=""([^""]*)""", RegexOptions.Singleline)
+            values(list.Groups(1).Value) = WebUtility.HtmlDecode(list.Groups(2).Value)
         Next
         For Each field As KeyValuePair(Of String, String) In fields
-            form.Add(New StringContent(field.Value), If(field.Key.StartsWith("ctl00$") OrElse field.Key.StartsWith("__"), field.Key, "ctl00$MainContent$" & field.Key))
+            values(If(field.Key.StartsWith("ctl00$") OrElse field.Key.StartsWith("__"), field.Key, "ctl00$MainContent$" & field.Key)) = field.Value
+        Next
+        Dim form As New MultipartFormDataContent()
+        For Each field As KeyValuePair(Of String, String) In values
+            form.Add(New StringContent(field.Value), field.Key)
         Next
         If file IsNot Nothing Then form.Add(New ByteArrayContent(file.Item3), "ctl00$MainContent$" & file.Item1, file.Item2)
         Return Send(New HttpRequestMessage(HttpMethod.Post, Url) With {.Content = form})
