@@ -19,7 +19,11 @@ Public Class MasterTests
     <Fact>
     Public Sub SignInShowsTheUserAndLogOutAndAWrongPasswordStays()
         Dim browser As New Browser(site.BaseUrl)
-        Assert.Contains(">Log In</a>", browser.Open("List.aspx"))
+        For Each signedInPage As String In {"EditProfile.aspx", "SheetUploading.aspx"}
+            Assert.Contains(">Log In</a>", browser.Open(signedInPage))
+            Assert.EndsWith("/Account/Login.aspx", browser.Url.AbsolutePath)
+        Next
+        Assert.Contains("href=""../UseProfileDisplay.aspx""", browser.Html)
         browser.SignIn("anna", "wrong")
         Assert.EndsWith("/Account/Login.aspx", browser.Url.AbsolutePath)
         Assert.DoesNotContain("Log Out", browser.Html)
