@@ -27,11 +27,10 @@ Public Class SiteFixture
         Dim browser As New Browser(BaseUrl)
         For attempt As Integer = 1 To 120
             Try
-                browser.Open("Account/Login.aspx")
-                Return
+                If browser.Open("Account/Login.aspx").Contains("LoginUser") Then Return
             Catch ex As HttpRequestException
-                Threading.Thread.Sleep(1000)
             End Try
+            Threading.Thread.Sleep(1000)
         Next
         Throw New TimeoutException("the site did not start")
     End Sub
