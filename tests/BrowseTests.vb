@@ -3,15 +3,16 @@ Imports Xunit
 <Collection("Site")>
 Public Class BrowseTests
     Private ReadOnly site As SiteFixture
+    Private ReadOnly browser As Browser
 
     Public Sub New(fixture As SiteFixture)
         site = fixture
+        browser = New Browser(site.BaseUrl)
+        browser.SignIn("anna", "anna-pass")
     End Sub
 
     <Fact>
     Public Sub ListShowsTheSheetsWithTheirLinks()
-        Dim browser As New Browser(site.BaseUrl)
-        browser.SignIn("anna", "anna-pass")
         Dim id As String = site.AddSheet(browser, "Listed sheet")
         Dim page As String = browser.Open("List.aspx")
         Assert.Contains("<td>Listed sheet</td>", page)
@@ -22,14 +23,12 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub TagSearchListsExactlyTheSheetsWithThatTag()
-        Dim browser As New Browser(site.BaseUrl)
-        browser.SignIn("anna", "anna-pass")
         Dim tagged As String = site.AddSheet(browser, "Tagged for search")
         site.AddSheet(browser, "Not tagged for search")
         browser.Open($"Details.aspx?ID={tagged}")
-        browser.Post(New Dictionary(Of String, String) From {{"tb_AddNewTag", "cut & paste"}, {"btn_AddNewTag", "Add tag"}})
+        browser.Post("tb_AddNewTag", "cut & paste", "btn_AddNewTag", "Add tag")
         Assert.Contains("SheetTags.aspx?TagName=cut+%26+paste", browser.Open("List.aspx"))
-        Dim page As String = browser.Post(New Dictionary(Of String, String) From {{"tb_TagSearch", "cut & paste"}, {"btn_TagSearch", "Find sheets"}})
+        Dim page As String = browser.Post("tb_TagSearch", "cut & paste", "btn_TagSearch", "Find sheets")
         Assert.Equal("?TagName=cut+%26+paste", browser.Url.Query)
         Assert.Contains("Tagged for search", page)
         Assert.DoesNotContain("Not tagged for search", page)
@@ -37,14 +36,12 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub SheetTagsAllDetailsAndProfilesShowTheirRows()
-        Dim browser As New Browser(site.BaseUrl)
-        browser.SignIn("anna", "anna-pass")
         Dim id As String = site.AddSheet(browser, "Overview sheet")
         browser.Open($"Details.aspx?ID={id}")
-        browser.Post(New Dictionary(Of String, String) From {{"tb_AddNewTag", "overview"}, {"btn_AddNewTag", "Add tag"}})
+        browser.Post("tb_AddNewTag", "overview", "btn_AddNewTag", "Add tag")
         Assert.Contains("<td>Overview sheet</td><td>overview</td>", browser.Open("SheetsTags.aspx"))
         browser.Open("SheetDetails.aspx")
-        Assert.Contains("<td>Overview sheet</td>", browser.Post(New Dictionary(Of String, String) From {{"Button1", "Refresh"}}))
+        Assert.Contains("<td>Overview sheet</td>", browser.Post("Button1", "Refresh"))
         Dim profiles As String = browser.Open("UseProfileDisplay.aspx")
         Assert.Contains("<td>anna</td>", profiles)
         Assert.Contains("<td>ben</td>", profiles)

@@ -12,7 +12,7 @@ Public Class MasterTests
     Public Sub HeaderSearchRedirectsWithTheTextAsOneQueryValue()
         Dim browser As New Browser(site.BaseUrl)
         browser.Open("Account/Login.aspx")
-        Dim target As String = browser.Post(New Dictionary(Of String, String) From {{"ctl00$tb_google", "a & b"}, {"ctl00$bt_google", "Search"}})
+        Dim target As String = browser.Post("ctl00$tb_google", "a & b", "ctl00$bt_google", "Search")
         Assert.Equal("http://www.google.com/search?q=a+%26+b", target)
     End Sub
 

@@ -27,8 +27,7 @@ Public Class ProfileAndUploadTests
         Dim browser As New Browser(site.BaseUrl)
         browser.SignIn("ben", "ben-pass")
         browser.Open("EditProfile.aspx")
-        browser.Post(New Dictionary(Of String, String) From {
-            {"tb_FirstName", "Benjamin"}, {"tb_Age", "51"}, {"ddl_Day", "31"}, {"ddl_Month", "12"}, {"ddl_Year", "1975"}, {"btn_Submit", "Save"}})
+        browser.Post("tb_FirstName", "Benjamin", "tb_Age", "51", "ddl_Day", "31", "ddl_Month", "12", "ddl_Year", "1975", "btn_Submit", "Save")
         Dim page As String = browser.Open("EditProfile.aspx")
         Assert.Contains("value=""Benjamin""", page)
         Assert.Contains("value=""Cole""", page)

@@ -14,14 +14,6 @@ Public Class SheetPageTests
         id = site.AddSheet(browser, "Sheet " & Guid.NewGuid().ToString("N"), "History")
     End Sub
 
-    Private Function Post(ParamArray fields As String()) As String
-        Dim values As New Dictionary(Of String, String)
-        For i As Integer = 0 To fields.Length - 1 Step 2
-            values(fields(i)) = fields(i + 1)
-        Next
-        Return browser.Post(values)
-    End Function
-
     <Fact>
     Public Sub DetailsShowTheSheet()
         Dim page As String = browser.Open($"Details.aspx?ID={id}")
@@ -40,9 +32,9 @@ Public Class SheetPageTests
     <Fact>
     Public Sub CommentsFromDetailsAndShowItAreListed()
         browser.Open($"Details.aspx?ID={id}")
-        Post("tb_CommTitle", "First title", "tb_commBody", "From details", "btn_AddComm", "Add comment")
+        browser.Post("tb_CommTitle", "First title", "tb_commBody", "From details", "btn_AddComm", "Add comment")
         browser.Open($"ShowIt.aspx?ID={id}")
-        Post("tb_TitleCom", "Second title", "tb_ComntBody", "From show", "btn_AddComnt", "Add comment")
+        browser.Post("tb_TitleCom", "Second title", "tb_ComntBody", "From show", "btn_AddComnt", "Add comment")
         Assert.EndsWith($"ShowIt.aspx?ID={id}", browser.Url.PathAndQuery)
         Dim page As String = browser.Open($"Details.aspx?ID={id}")
         Assert.Contains("<td>anna</td><td>First title</td><td>From details</td>", page)
@@ -53,9 +45,9 @@ Public Class SheetPageTests
     Public Sub CheckedTagsAndANewTagAreLinked()
         Dim tag As String = "new " & id
         browser.Open($"Details.aspx?ID={id}")
-        Post("tb_AddNewTag", tag, "btn_AddNewTag", "Add tag")
+        browser.Post("tb_AddNewTag", tag, "btn_AddNewTag", "Add tag")
         Assert.Equal($"1|{id}", site.Sql($"SELECT COUNT(*), MAX(st.Sheets_fkID) FROM Tags t JOIN SheetsTags st ON st.Tags_fkID = t.ID WHERE t.Tags = '{tag}'"))
-        Post("tb_AddNewTag", "other " & id, "btn_AddNewTag", "Add tag")
+        browser.Post("tb_AddNewTag", "other " & id, "btn_AddNewTag", "Add tag")
 
         Dim other As String = site.AddSheet(browser, "Checked tags " & id)
         Dim page As String = browser.Open($"Details.aspx?ID={other}")
@@ -74,29 +66,29 @@ Public Class SheetPageTests
         browser.Open($"ShowIt.aspx?ID={id}")
         Dim stale As String = browser.Html
         browser.Open($"Details.aspx?ID={id}")
-        Dim page As String = Post("__EVENTTARGET", "ctl00$MainContent$LinkButton1")
+        Dim page As String = browser.Post("__EVENTTARGET", "ctl00$MainContent$LinkButton1")
         Assert.Equal("1", site.Sql($"SELECT Likes FROM ActivitySheet WHERE ID = {id}"))
         Assert.Contains("<a id=""ctl00_MainContent_LinkButton1"" class=""aspNetDisabled"">", page)
 
         browser.Open($"ShowIt.aspx?ID={id}")
         browser.Html = stale
-        Post("__EVENTTARGET", "ctl00$MainContent$LinkButton1")
+        browser.Post("__EVENTTARGET", "ctl00$MainContent$LinkButton1")
         Assert.Equal("1", site.Sql($"SELECT Likes FROM ActivitySheet WHERE ID = {id}"))
 
         Dim ben As New Browser(site.BaseUrl)
         ben.SignIn("ben", "ben-pass")
         ben.Open($"ShowIt.aspx?ID={id}")
-        ben.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$MainContent$LinkButton1"}})
+        ben.Post("__EVENTTARGET", "ctl00$MainContent$LinkButton1")
         Assert.Equal("2|anna,ben", site.Sql($"SELECT Likes, (SELECT GROUP_CONCAT(liker) FROM usersheetliking WHERE sheetid = {id}) FROM ActivitySheet WHERE ID = {id}"))
     End Sub
 
     <Fact>
     Public Sub ASecondRatingReplacesTheFirst()
         browser.Open($"Details.aspx?ID={id}")
-        Post("Rating1", "4", "btn_SaveRating", "Save rating")
+        browser.Post("Rating1", "4", "btn_SaveRating", "Save rating")
         Assert.Equal("4|anna", site.Sql($"SELECT Rating, Rater FROM UserSheetRating WHERE SheetID = {id}"))
         browser.Open($"ShowIt.aspx?ID={id}")
-        Post("Rating1", "2", "btn_SaveRating", "Save rating")
+        browser.Post("Rating1", "2", "btn_SaveRating", "Save rating")
         Assert.Equal("2|anna", site.Sql($"SELECT Rating, Rater FROM UserSheetRating WHERE SheetID = {id}"))
     End Sub
 End Class

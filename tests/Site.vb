@@ -107,10 +107,18 @@ Public Class Browser
         Return Send(New HttpRequestMessage(HttpMethod.Post, Url) With {.Content = form})
     End Function
 
+    ''' <summary>Posts the current page's form with the given name, value pairs.</summary>
+    Public Function Post(ParamArray fields As String()) As String
+        Dim values As New Dictionary(Of String, String)
+        For i As Integer = 0 To fields.Length - 1 Step 2
+            values(fields(i)) = fields(i + 1)
+        Next
+        Return Post(values)
+    End Function
+
     Public Sub SignIn(user As String, password As String)
         Open("Account/Login.aspx")
-        Post(New Dictionary(Of String, String) From {
-            {"LoginUser$UserName", user}, {"LoginUser$Password", password}, {"LoginUser$LoginButton", "Log In"}})
+        Post("LoginUser$UserName", user, "LoginUser$Password", password, "LoginUser$LoginButton", "Log In")
     End Sub
 
     Private Function Send(request As HttpRequestMessage) As String
