@@ -59,7 +59,9 @@ Namespace System.Data.OleDb
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
-            Return New OleDbDataReader(CreateCommand().ExecuteReader())
+            Using command As DbCommand = CreateCommand(), reader As DbDataReader = command.ExecuteReader()
+                Return New OleDbDataReader(reader)
+            End Using
         End Function
 
         Private Function CreateCommand() As DbCommand
@@ -80,32 +82,46 @@ Namespace System.Data.OleDb
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Holds the rows read at once, so that no SQLite statement stays open: the site leaves readers
+    ''' unclosed, and an open statement would keep other writes locked out, which Access does not do.
+    ''' </summary>
     Public Class OleDbDataReader
-        Private ReadOnly reader As DbDataReader
+        Private ReadOnly names As New List(Of String)
+        Private ReadOnly rows As New List(Of Object())
+        Private current As Integer = -1
 
-        Friend Sub New(inner As DbDataReader)
-            reader = inner
+        Friend Sub New(reader As DbDataReader)
+            For i As Integer = 0 To reader.FieldCount - 1
+                names.Add(reader.GetName(i))
+            Next
+            While reader.Read()
+                Dim row(reader.FieldCount - 1) As Object
+                reader.GetValues(row)
+                rows.Add(row)
+            End While
         End Sub
 
         Public Function Read() As Boolean
-            Return reader.Read()
+            current += 1
+            Return current < rows.Count
         End Function
 
         Public ReadOnly Property HasRows As Boolean
             Get
-                Return reader.HasRows
+                Return rows.Count > 0
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ordinal As Integer) As Object
             Get
-                Return reader(ordinal)
+                Return rows(current)(ordinal)
             End Get
         End Property
 
         Default Public ReadOnly Property Item(name As String) As Object
             Get
-                Return reader(name)
+                Return rows(current)(names.FindIndex(Function(n) String.Equals(n, name, StringComparison.OrdinalIgnoreCase)))
             End Get
         End Property
     End Class
