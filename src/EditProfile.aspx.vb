@@ -11,44 +11,44 @@ Public Class EditProfile
         If Not IsPostBack Then
             Dim sqlStr As String = "SELECT * FROM UserProfile WHERE DinerId=@f8"
 
-            Dim Conn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-            Conn.Open()
+            Using Conn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+                Conn.Open()
 
-            Dim Comm As New OleDbCommand(sqlStr, Conn)
+                Dim Comm As New OleDbCommand(sqlStr, Conn)
 
-            Comm.Parameters.AddWithValue("@f8", User.Identity.Name)
+                Comm.Parameters.AddWithValue("@f8", User.Identity.Name)
 
-            Dim Read As OleDbDataReader
-            Read = Comm.ExecuteReader
+                Dim Read As OleDbDataReader
+                Read = Comm.ExecuteReader
 
-            ' The result of Read() is not checked; with no row for this user, the field reads
-            ' below throw.
-            Read.Read()
+                ' With no row for this user yet, the fields stay empty.
+                If Read.Read() Then
+                    If Not IsDBNull(Read("FirstName")) Then tb_FirstName.Text = Read("FirstName")
+                    If Not IsDBNull(Read("LastName")) Then tb_LastName.Text = Read("LastName")
+                    If Not IsDBNull(Read("Gender")) Then tb_Gender.Text = Read("Gender")
+                    If Not IsDBNull(Read("age")) Then tb_Age.Text = Read("age")
+                    If Not IsDBNull(Read("Grades")) Then tb_TeachingGrade.Text = Read("Grades")
+                    If Not IsDBNull(Read("TeachingSubject")) Then tb_TeachingSubject.Text = Read("TeachingSubject")
 
-            If Not IsDBNull(Read("FirstName")) Then tb_FirstName.Text = Read("FirstName")
-            If Not IsDBNull(Read("LastName")) Then tb_LastName.Text = Read("LastName")
-            If Not IsDBNull(Read("Gender")) Then tb_Gender.Text = Read("Gender")
-            If Not IsDBNull(Read("age")) Then tb_Age.Text = Read("age")
-            If Not IsDBNull(Read("Grades")) Then tb_TeachingGrade.Text = Read("Grades")
-            If Not IsDBNull(Read("TeachingSubject")) Then tb_TeachingSubject.Text = Read("TeachingSubject")
+                    If Not IsDBNull(Read("DateOfBirth")) Then
+                        Dim userDate As Date = Read("DateOfBirth")
 
-            If Not IsDBNull(Read("DateOfBirth")) Then
-                Dim userDate As Date = Read("DateOfBirth")
-
-                ' Each value must exist as an item in its list, e.g. year 1975 needs a "1975"
-                ' item, or setting it fails.
-                ddl_Year.SelectedValue = userDate.Year
-                ddl_Month.SelectedValue = userDate.Month
-                ddl_Day.SelectedValue = userDate.Day
-            End If
+                        ' Each value must exist as an item in its list, e.g. year 1975 needs a "1975"
+                        ' item, or setting it fails.
+                        ddl_Year.SelectedValue = userDate.Year
+                        ddl_Month.SelectedValue = userDate.Month
+                        ddl_Day.SelectedValue = userDate.Day
+                    End If
 
 
-            ' The stored path, e.g. "~/Images/<guid>.jpg", is kept in txtimg so a submit without a
-            ' new upload writes it back unchanged.
-            If Not IsDBNull(Read("portrait")) Then
-                txtimg.Text = Read("portrait")
-                imgpicture.ImageUrl = Read("portrait")
-            End If
+                    ' The stored path, e.g. "~/Images/<guid>.jpg", is kept in txtimg so a submit without a
+                    ' new upload writes it back unchanged.
+                    If Not IsDBNull(Read("portrait")) Then
+                        txtimg.Text = Read("portrait")
+                        imgpicture.ImageUrl = Read("portrait")
+                    End If
+                End If
+            End Using
 
         End If
     End Sub
@@ -69,34 +69,35 @@ Public Class EditProfile
             End If
         End If
 
-        ' Throws if the day does not exist in that month, e.g. day 31 with month 2.
-        Dim userDate As Date = New Date(CInt(ddl_Year.SelectedValue), CInt(ddl_Month.SelectedValue), CInt(ddl_Day.SelectedValue))
+        ' A day past the end of the month, e.g. day 31 with month 2, becomes the month's last day.
+        Dim userDate As Date = New Date(CInt(ddl_Year.SelectedValue), CInt(ddl_Month.SelectedValue), Math.Min(CInt(ddl_Day.SelectedValue), Date.DaysInMonth(CInt(ddl_Year.SelectedValue), CInt(ddl_Month.SelectedValue))))
 
         Dim sqlStr As String = "UPDATE UserProfile SET FirstName=@f1, LastName=@f2, Portrait=@f3,  DateOfBirth=@f4,Grades=@f5, TeachingSubject=@f6, Gender=@f7 ,age=@f8 WHERE DinerId=@f9"
-        Dim Conn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+        Using Conn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
 
 
-        Conn.Open()
-        Dim Comm As New OleDbCommand(sqlStr, Conn)
+            Conn.Open()
+            Dim Comm As New OleDbCommand(sqlStr, Conn)
 
-        ' OLE DB binds parameters by position, not by name, so these must be added in the same
-        ' order as @f1..@f9 in the SQL.
-        Comm.Parameters.AddWithValue("@f1", tb_FirstName.Text)
-        Comm.Parameters.AddWithValue("@f2", tb_LastName.Text)
-        Comm.Parameters.AddWithValue("@f3", txtimg.Text)
-        ' Sent as text, e.g. 5 March 1980 becomes "03/05/1980".
-        Comm.Parameters.AddWithValue("@f4", userDate.Date.ToString("MM/dd/yyyy"))
-        Comm.Parameters.AddWithValue("@f5", tb_TeachingGrade.Text)
-        Comm.Parameters.AddWithValue("@f6", tb_TeachingSubject.Text)
-        Comm.Parameters.AddWithValue("@f7", tb_Gender.Text)
-        Comm.Parameters.AddWithValue("@f8", tb_Age.Text)
-        Comm.Parameters.AddWithValue("@f9", User.Identity.Name)
+            ' OLE DB binds parameters by position, not by name, so these must be added in the same
+            ' order as @f1..@f9 in the SQL.
+            Comm.Parameters.AddWithValue("@f1", tb_FirstName.Text)
+            Comm.Parameters.AddWithValue("@f2", tb_LastName.Text)
+            Comm.Parameters.AddWithValue("@f3", txtimg.Text)
+            ' Sent as text, e.g. 5 March 1980 becomes "03/05/1980".
+            Comm.Parameters.AddWithValue("@f4", userDate.Date.ToString("MM/dd/yyyy"))
+            Comm.Parameters.AddWithValue("@f5", tb_TeachingGrade.Text)
+            Comm.Parameters.AddWithValue("@f6", tb_TeachingSubject.Text)
+            Comm.Parameters.AddWithValue("@f7", tb_Gender.Text)
+            Comm.Parameters.AddWithValue("@f8", tb_Age.Text)
+            Comm.Parameters.AddWithValue("@f9", User.Identity.Name)
 
-        Comm.ExecuteNonQuery()
-        Conn.Close()
+            Comm.ExecuteNonQuery()
+            Conn.Close()
 
-        Comm.Dispose()
-        Conn.Dispose()
+            Comm.Dispose()
+            Conn.Dispose()
+        End Using
     End Sub
     ''' <summary>
     ''' Returns the text after the last dot with a dot in front, e.g. "a.photo.JPG" gives ".JPG"; a

@@ -23,10 +23,10 @@ Public Class SheetPageTests
 
     <Fact>
     Public Sub ShowItShowsTheSheet()
-        Dim name As String = site.Sql($"SELECT ShtName FROM ActivitySheet WHERE ID = {id}")
+        Dim row As String() = site.Sql($"SELECT ShtName, ShtFile FROM ActivitySheet WHERE ID = {id}").Split("|"c)
         Dim page As String = browser.Open($"ShowIt.aspx?ID={id}")
-        Assert.Contains($"<td>Name</td><td>{name}</td>", page)
-        Assert.Contains($"href=""Sheets/{name}.txt""", page)
+        Assert.Contains($"<td>Name</td><td>{row(0)}</td>", page)
+        Assert.Contains($"href=""{row(1)}""", page)
     End Sub
 
     <Fact>
