@@ -18,25 +18,26 @@ Public Class ShowIt
 
             Dim checkSql As String = "select  liker from usersheetliking " & _
                                      " where liker=@f1 and  sheetid=@f2 "
-            Dim checkConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-            checkConn.Open()
-            Dim checkCmd As New OleDbCommand(checkSql, checkConn)
-            ' OleDb binds parameters by position, not by name, so values must be added in the
-            ' order the placeholders appear.
-            checkCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-            checkCmd.Parameters.AddWithValue("@f2", Request.QueryString("id").ToString)
+            Using checkConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+                checkConn.Open()
+                Dim checkCmd As New OleDbCommand(checkSql, checkConn)
+                ' OleDb binds parameters by position, not by name, so values must be added in the
+                ' order the placeholders appear.
+                checkCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
+                checkCmd.Parameters.AddWithValue("@f2", Request.QueryString("id").ToString)
 
-            Dim checkreader As OleDbDataReader = checkCmd.ExecuteReader
+                Dim checkreader As OleDbDataReader = checkCmd.ExecuteReader
 
-            checkreader.Read()
+                checkreader.Read()
 
-            ' HasRows is true if any row matched, whatever Read returned. A match means this user
-            ' already liked this sheet.
-            If checkreader.HasRows Then
+                ' HasRows is true if any row matched, whatever Read returned. A match means this user
+                ' already liked this sheet.
+                If checkreader.HasRows Then
 
-                LinkButton1.Enabled = False
+                    LinkButton1.Enabled = False
 
-            End If
+                End If
+            End Using
 
         Catch ex As Exception
 
@@ -46,17 +47,18 @@ Public Class ShowIt
 
     Protected Sub btn_AddComnt_Click(sender As Object, e As EventArgs) Handles btn_AddComnt.Click
         Dim ComntSql As String = "INSERT INTO Comments (Author,Title,CommentBody,Sheet_fkID) VALUES (@f1,@f2,@f3,@f4)"
-        Dim ComntConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-        Dim ComntCmd As New OleDbCommand(ComntSql, ComntConn)
-        ComntCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-        ComntCmd.Parameters.AddWithValue("@f2", tb_TitleCom.Text)
-        ComntCmd.Parameters.AddWithValue("@f3", tb_ComntBody.Text)
-        ComntCmd.Parameters.AddWithValue("@f4", Request.QueryString("ID"))
-        ComntConn.Open()
-        ComntCmd.ExecuteNonQuery()
-        ComntConn.Close()
-        ComntCmd.Dispose()
-        ComntConn.Dispose()
+        Using ComntConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+            Dim ComntCmd As New OleDbCommand(ComntSql, ComntConn)
+            ComntCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
+            ComntCmd.Parameters.AddWithValue("@f2", tb_TitleCom.Text)
+            ComntCmd.Parameters.AddWithValue("@f3", tb_ComntBody.Text)
+            ComntCmd.Parameters.AddWithValue("@f4", Request.QueryString("ID"))
+            ComntConn.Open()
+            ComntCmd.ExecuteNonQuery()
+            ComntConn.Close()
+            ComntCmd.Dispose()
+            ComntConn.Dispose()
+        End Using
 
         ' Redirecting back to the sheet turns the post into a plain GET, so refreshing the page
         ' does not post the comment again.
@@ -73,28 +75,29 @@ Public Class ShowIt
 
             Dim checkSql As String = "select  liker from usersheetliking " & _
                                      " where liker=@f1 and  sheetid=@f2 "
-            Dim checkConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-            checkConn.Open()
-            Dim checkCmd As New OleDbCommand(checkSql, checkConn)
-            checkCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-            checkCmd.Parameters.AddWithValue("@f2", Request.QueryString("id").ToString)
+            Using checkConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+                checkConn.Open()
+                Dim checkCmd As New OleDbCommand(checkSql, checkConn)
+                checkCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
+                checkCmd.Parameters.AddWithValue("@f2", Request.QueryString("id").ToString)
 
-            Dim checkreader As OleDbDataReader = checkCmd.ExecuteReader
+                Dim checkreader As OleDbDataReader = checkCmd.ExecuteReader
 
-            checkreader.Read()
+                checkreader.Read()
 
-            ' An existing like row ends the handler without inserting, so each user likes a sheet
-            ' at most once.
-            If checkreader.HasRows Then
+                ' An existing like row ends the handler without inserting, so each user likes a sheet
+                ' at most once.
+                If checkreader.HasRows Then
 
-                Exit Sub
-            End If
+                    Exit Sub
+                End If
 
 
-            likedatasource.Insert()
-            likedatasource.Update()
+                likedatasource.Insert()
+                likedatasource.Update()
 
-            LinkButton1.Enabled = False
+                LinkButton1.Enabled = False
+            End Using
 
         Catch ex As Exception
 
@@ -108,26 +111,27 @@ Public Class ShowIt
     ''' earlier one.
     ''' </summary>
     Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles btn_SaveRating.Click
-        Dim RatingConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-        Dim RatingSelectSQL As String = "DELETE FROM UserSheetRating WHERE Rater=@f1 AND SheetID=@f2"
-        Dim RatingSelectCmd As New OleDbCommand(RatingSelectSQL, RatingConn)
-        RatingSelectCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-        RatingSelectCmd.Parameters.AddWithValue("@f2", Request.Params("ID"))
-        RatingConn.Open()
-        RatingSelectCmd.ExecuteNonQuery()
-        RatingSelectCmd.Dispose()
-        RatingConn.Close()
+        Using RatingConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
+            Dim RatingSelectSQL As String = "DELETE FROM UserSheetRating WHERE Rater=@f1 AND SheetID=@f2"
+            Dim RatingSelectCmd As New OleDbCommand(RatingSelectSQL, RatingConn)
+            RatingSelectCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
+            RatingSelectCmd.Parameters.AddWithValue("@f2", Request.Params("ID"))
+            RatingConn.Open()
+            RatingSelectCmd.ExecuteNonQuery()
+            RatingSelectCmd.Dispose()
+            RatingConn.Close()
 
-        Dim RatingSQL As String = "INSERT INTO UserSheetRating (Rating,Rater,SheetID) VALUES (@f1,@f2,@f3)"
-        Dim RatingCmd As New OleDbCommand(RatingSQL, RatingConn)
-        ' The same connection is reopened after Close for the insert.
-        RatingConn.Open()
-        RatingCmd.Parameters.AddWithValue("@f1", Rating1.CurrentRating)
-        RatingCmd.Parameters.AddWithValue("@f2", User.Identity.Name)
-        RatingCmd.Parameters.AddWithValue("@f3", Request.Params("ID"))
-        RatingCmd.ExecuteNonQuery()
-        RatingCmd.Dispose()
-        RatingConn.Dispose()
+            Dim RatingSQL As String = "INSERT INTO UserSheetRating (Rating,Rater,SheetID) VALUES (@f1,@f2,@f3)"
+            Dim RatingCmd As New OleDbCommand(RatingSQL, RatingConn)
+            ' The same connection is reopened after Close for the insert.
+            RatingConn.Open()
+            RatingCmd.Parameters.AddWithValue("@f1", Rating1.CurrentRating)
+            RatingCmd.Parameters.AddWithValue("@f2", User.Identity.Name)
+            RatingCmd.Parameters.AddWithValue("@f3", Request.Params("ID"))
+            RatingCmd.ExecuteNonQuery()
+            RatingCmd.Dispose()
+            RatingConn.Dispose()
+        End Using
     End Sub
 
     Protected Sub likedatasource_Selecting(sender As Object, e As SqlDataSourceSelectingEventArgs) Handles likedatasource.Selecting

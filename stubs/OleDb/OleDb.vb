@@ -2,7 +2,7 @@
 ' members that the site calls; each call is handed on to SQLite through the ADO.NET provider
 ' "Mono.Data.Sqlite", with the same connection string as Web.config. As OLE DB does, parameters
 ' bind by position: each @name in the SQL becomes "?" and takes the values in the order added.
-' Jet's "SELECT TOP n ..." becomes "SELECT ... LIMIT n".
+' Jet's "@@IDENTITY" becomes SQLite's "last_insert_rowid()".
 Imports System.Collections.Generic
 Imports System.Data.Common
 Imports System.Text.RegularExpressions
@@ -65,9 +65,7 @@ Namespace System.Data.OleDb
         End Function
 
         Private Function CreateCommand() As DbCommand
-            Dim sql As String = Regex.Replace(commandText, "@\w+", "?")
-            sql = Regex.Replace(sql, "^\s*SELECT\s+TOP\s+(\d+)\s+(.*)$", "SELECT $2 LIMIT $1",
-                                RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim sql As String = Regex.Replace(commandText.Replace("@@IDENTITY", "last_insert_rowid()"), "@\w+", "?")
             Dim command As DbCommand = connection.Inner.CreateCommand()
             command.CommandText = sql
             For Each value As Object In Parameters.Values
