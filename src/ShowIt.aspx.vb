@@ -110,15 +110,15 @@ Public Class ShowIt
     ''' Deleting first leaves at most one rating per rater and sheet, so a new rating replaces the
     ''' earlier one.
     ''' </summary>
-    Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles btn_SaveRating.Click
+    Protected Sub btn_SaveRating_Click(sender As Object, e As EventArgs) Handles btn_SaveRating.Click
         Using RatingConn As New OleDbConnection(ConfigurationManager.ConnectionStrings("SheetsConnectionString").ConnectionString)
-            Dim RatingSelectSQL As String = "DELETE FROM UserSheetRating WHERE Rater=@f1 AND SheetID=@f2"
-            Dim RatingSelectCmd As New OleDbCommand(RatingSelectSQL, RatingConn)
-            RatingSelectCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-            RatingSelectCmd.Parameters.AddWithValue("@f2", Request.Params("ID"))
+            Dim RatingDeleteSQL As String = "DELETE FROM UserSheetRating WHERE Rater=@f1 AND SheetID=@f2"
+            Dim RatingDeleteCmd As New OleDbCommand(RatingDeleteSQL, RatingConn)
+            RatingDeleteCmd.Parameters.AddWithValue("@f1", User.Identity.Name)
+            RatingDeleteCmd.Parameters.AddWithValue("@f2", Request.Params("ID"))
             RatingConn.Open()
-            RatingSelectCmd.ExecuteNonQuery()
-            RatingSelectCmd.Dispose()
+            RatingDeleteCmd.ExecuteNonQuery()
+            RatingDeleteCmd.Dispose()
             RatingConn.Close()
 
             Dim RatingSQL As String = "INSERT INTO UserSheetRating (Rating,Rater,SheetID) VALUES (@f1,@f2,@f3)"

@@ -11,7 +11,7 @@ Public Class Site
 
     End Sub
 
-    Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles bt_google.Click
+    Protected Sub bt_google_Click(sender As Object, e As EventArgs) Handles bt_google.Click
         Dim google As String
         ' UrlEncode keeps the text in the single q value. For example, "a & b" becomes "a+%26+b".
         google = "http://www.google.com/search?q=" & Server.UrlEncode(tb_google.Text)
