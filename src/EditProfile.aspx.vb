@@ -18,20 +18,20 @@ Public Class EditProfile
 
                 Comm.Parameters.AddWithValue("@f8", User.Identity.Name)
 
-                Dim Read As OleDbDataReader
-                Read = Comm.ExecuteReader
+                Dim reader As OleDbDataReader
+                reader = Comm.ExecuteReader
 
                 ' With no row for this user yet, the fields stay empty.
-                If Read.Read() Then
-                    If Not IsDBNull(Read("FirstName")) Then tb_FirstName.Text = Read("FirstName")
-                    If Not IsDBNull(Read("LastName")) Then tb_LastName.Text = Read("LastName")
-                    If Not IsDBNull(Read("Gender")) Then tb_Gender.Text = Read("Gender")
-                    If Not IsDBNull(Read("age")) Then tb_Age.Text = Read("age")
-                    If Not IsDBNull(Read("Grades")) Then tb_TeachingGrade.Text = Read("Grades")
-                    If Not IsDBNull(Read("TeachingSubject")) Then tb_TeachingSubject.Text = Read("TeachingSubject")
+                If reader.Read() Then
+                    If Not IsDBNull(reader("FirstName")) Then tb_FirstName.Text = reader("FirstName")
+                    If Not IsDBNull(reader("LastName")) Then tb_LastName.Text = reader("LastName")
+                    If Not IsDBNull(reader("Gender")) Then tb_Gender.Text = reader("Gender")
+                    If Not IsDBNull(reader("age")) Then tb_Age.Text = reader("age")
+                    If Not IsDBNull(reader("Grades")) Then tb_TeachingGrade.Text = reader("Grades")
+                    If Not IsDBNull(reader("TeachingSubject")) Then tb_TeachingSubject.Text = reader("TeachingSubject")
 
-                    If Not IsDBNull(Read("DateOfBirth")) Then
-                        Dim userDate As Date = Read("DateOfBirth")
+                    If Not IsDBNull(reader("DateOfBirth")) Then
+                        Dim userDate As Date = reader("DateOfBirth")
 
                         ' Each value must exist as an item in its list, e.g. year 1975 needs a "1975"
                         ' item, or setting it fails.
@@ -43,9 +43,9 @@ Public Class EditProfile
 
                     ' The stored path, e.g. "~/Images/<guid>.jpg", is kept in txtimg so a submit without a
                     ' new upload writes it back unchanged.
-                    If Not IsDBNull(Read("portrait")) Then
-                        txtimg.Text = Read("portrait")
-                        imgpicture.ImageUrl = Read("portrait")
+                    If Not IsDBNull(reader("portrait")) Then
+                        txtimg.Text = reader("portrait")
+                        imgpicture.ImageUrl = reader("portrait")
                     End If
                 End If
             End Using
@@ -104,12 +104,11 @@ Public Class EditProfile
     ''' name with no dot gives "." plus the whole name.
     ''' </summary>
     Function getsuffix(ByRef fn As String)
-        Dim str As String = fn
-        Dim result() As String = str.Split(".")
+        Dim result() As String = fn.Split(".")
 
 
-        Dim sufffix As String = result(result.Length - 1)
-        Return "." & sufffix
+        Dim suffix As String = result(result.Length - 1)
+        Return "." & suffix
 
     End Function
 
